@@ -35,11 +35,15 @@ Public Class Form1Tests
 
     Private Sub Expect(ParamArray urls As String())
         For Each url In urls
-            Dim script = Path.Combine(browser, url)
-            Directory.CreateDirectory(Path.GetDirectoryName(script))
-            File.WriteAllText(script, "#!/bin/sh" & vbLf & "echo """ & url & """ >> " & browser & "/opened" & vbLf)
+            WriteScript(Path.Combine(browser, url), url)
         Next
-        Process.Start(New ProcessStartInfo("chmod", "-R +x " & browser) With {.UseShellExecute = False}).WaitForExit()
+    End Sub
+
+    ' Writes an executable script at path that, when run, adds name to the file opened.
+    Private Sub WriteScript(script As String, name As String)
+        Directory.CreateDirectory(Path.GetDirectoryName(script))
+        File.WriteAllText(script, "#!/bin/sh" & vbLf & "echo """ & name & """ >> " & browser & "/opened" & vbLf)
+        Process.Start(New ProcessStartInfo("chmod", "+x """ & script & """") With {.UseShellExecute = False}).WaitForExit()
     End Sub
 
     ' The URLs the browser was handed, sorted, once count of them have arrived.
@@ -185,8 +189,7 @@ Public Class Form1Tests
     Public Sub ShowHistoryHandsHistoryIniToTheShell()
         form.Show()
         Assert.Equal("履歴が存在しません", Answer(DialogResult.OK, AddressOf form.履歴の表示ToolStripMenuItem.PerformClick))
-        File.WriteAllText(history, "#!/bin/sh" & vbLf & "echo history.ini >> " & browser & "/opened" & vbLf)
-        Process.Start(New ProcessStartInfo("chmod", "+x " & history) With {.UseShellExecute = False}).WaitForExit()
+        WriteScript(history, "history.ini")
         form.履歴の表示ToolStripMenuItem.PerformClick()
         Assert.Equal({"history.ini"}, Opened(1))
     End Sub
