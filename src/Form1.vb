@@ -14,18 +14,18 @@ Public Class Form1
 
         Dim introot As String
         introot = System.Windows.Forms.Application.StartupPath()
-        Dim FMNI As String = introot & "\confing.ini"
+        Dim configPath As String = introot & "\confing.ini"
 
         ' Dir returns "" only when no file matches. The attribute mask lets hidden, system or
         ' read-only copies still count as present.
-        If (Dir(FMNI, FileAttribute.ReadOnly Or FileAttribute.Hidden Or FileAttribute.System Or FileAttribute.Archive) = "") Then
+        If (Dir(configPath, FileAttribute.ReadOnly Or FileAttribute.Hidden Or FileAttribute.System Or FileAttribute.Archive) = "") Then
             Dim hw As Global.System.IO.StreamWriter
             hw = New Global.System.IO.StreamWriter(introot & "\confing.ini", False, System.Text.Encoding.GetEncoding("Shift-JIS"))
             hw.Write(0)
             hw.Close()
         Else
             Dim hr As Global.System.IO.StreamReader
-            hr = New Global.System.IO.StreamReader(FMNI, System.Text.Encoding.GetEncoding("Shift-JIS"))
+            hr = New Global.System.IO.StreamReader(configPath, System.Text.Encoding.GetEncoding("Shift-JIS"))
             ' confing.ini holds one digit written by Write(0) or Write(1), with no line break. Any
             ' other whole number falls to the reset branch below. Text that is not a number makes
             ' CType throw before that check.
@@ -439,10 +439,10 @@ Public Class Form1
 
         Dim introot As String
         introot = System.Windows.Forms.Application.StartupPath()
-        Dim FUN As String = introot & "\history.ini"
+        Dim historyPath As String = introot & "\history.ini"
 
 
-        If (Dir(FUN, FileAttribute.ReadOnly Or FileAttribute.Hidden Or FileAttribute.System Or FileAttribute.Archive) = "") Then
+        If (Dir(historyPath, FileAttribute.ReadOnly Or FileAttribute.Hidden Or FileAttribute.System Or FileAttribute.Archive) = "") Then
             MessageBox.Show("履歴が存在しません", "エラー")
         Else
             ' Opens history.ini with whatever program Windows associates with .ini files.
@@ -454,10 +454,10 @@ Public Class Form1
     Private Sub 履歴の消去ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 履歴の消去ToolStripMenuItem.Click
         Dim introot As String
         introot = System.Windows.Forms.Application.StartupPath()
-        Dim ORJS As String = introot & "\history.ini"
+        Dim historyPath As String = introot & "\history.ini"
 
 
-        If (Dir(ORJS, FileAttribute.ReadOnly Or FileAttribute.Hidden Or FileAttribute.System Or FileAttribute.Archive) = "") Then
+        If (Dir(historyPath, FileAttribute.ReadOnly Or FileAttribute.Hidden Or FileAttribute.System Or FileAttribute.Archive) = "") Then
             MessageBox.Show("検索履歴が存在しません", "エラー")
         Else
             Dim result As DialogResult = _
