@@ -73,7 +73,7 @@ Public Class Form1
     Private Sub TextBox1_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox1.KeyPress
         'TextBox1_KeyPressイベント
         'エンターキーでGoogle検索開始
-        If e.KeyChar = Microsoft.VisualBasic.ChrW(13) Then
+        If e.KeyChar = Microsoft.VisualBasic.ControlChars.Cr Then
 
             '検索欄が空白の場合
             If TextBox1.Text = Nothing Then

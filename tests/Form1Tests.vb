@@ -75,7 +75,7 @@ Public Class Form1Tests
     End Function
 
     Private Sub PressEnter()
-        GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form.TextBox1, {New KeyPressEventArgs(ChrW(13))})
+        GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form.TextBox1, {New KeyPressEventArgs(ControlChars.Cr)})
     End Sub
 
     Private Function HistoryLines() As String()
