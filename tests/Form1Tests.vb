@@ -130,9 +130,10 @@ Public Class Form1Tests
         form.Button1.PerformClick()
         PressEnter()
         Assert.Equal({google, google}, Opened(2))
-        Assert.Equal(2, HistoryLines().Length)
-        Assert.All(HistoryLines(), Sub(line) DateTime.Parse(line.Substring(0, line.Length - Keyword.Length - 2)))
-        Assert.All(HistoryLines(), Sub(line) Assert.EndsWith("  " & Keyword, line))
+        Dim lines = HistoryLines()
+        Assert.Equal(2, lines.Length)
+        Assert.All(lines, Sub(line) DateTime.Parse(line.Substring(0, line.Length - Keyword.Length - 2)))
+        Assert.All(lines, Sub(line) Assert.EndsWith("  " & Keyword, line))
 
         form.TextBox1.Text = ""
         Assert.Equal("検索欄が空白です", Answer(DialogResult.OK, AddressOf form.Button1.PerformClick))
